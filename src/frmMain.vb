@@ -19,8 +19,9 @@ Public Class frmMain
     Dim blnModified = False
     ''' <summary>
     ''' "SYNC" or "ASYNC", taken from the loaded file. It decides which request path Start uses.
+    ''' A setup that came from no file is sent as "SYNC", as SaveConfiguration would write it.
     ''' </summary>
-    Dim strMode As String
+    Dim strMode As String = "SYNC"
     Dim strExe As String
     ''' <summary>
     ''' Folder of the last opened or saved configuration file. Used as the starting folder for the
@@ -141,6 +142,7 @@ Public Class frmMain
         txtHeaders.Text = ""
         dgvData.Rows.Clear()
         lblConfFile.Text = "（新規）"
+        strMode = "SYNC"
         ' Clearing the controls fires their change handlers, which set blnModified to True.
         ' Resetting it last makes a cleared form count as unchanged.
         blnModified = False
@@ -195,9 +197,9 @@ Public Class frmMain
                             ' shows the Post Data grid only for POST.
                             cmbMethod.SelectedItem = Trim(node.InnerText)
                         Case "Mode"
-                            ' Mode is read only here. StartToolStripMenuItem sends a request only
-                            ' for "SYNC" or "ASYNC", so Start sends nothing when no file is loaded
-                            ' or when Mode holds any other value.
+                            ' Mode is read only here. ClearConfiguration has reset it to "SYNC",
+                            ' which a file without Mode keeps. StartToolStripMenuItem sends a
+                            ' request only for "SYNC" or "ASYNC".
                             strMode = Trim(node.InnerText)
                         Case "Header"
                             Dim bln As Boolean
@@ -1326,8 +1328,7 @@ Public Class frmMain
         tsStatusMessage.Text = Now() & " Started!"
 
         swt.Start()
-        ' strMode is set only from a loaded file's Mode element, so it is Nothing until a file is
-        ' loaded.
+        ' strMode comes from a loaded file's Mode element, and is "SYNC" for a setup from no file.
         If (strMode = "SYNC") Then
             Call HttpRequestSync(strUrl, strHttpMethod, strHttpPostData)
         ElseIf (strMode = "ASYNC") Then

@@ -1,0 +1,23 @@
+Imports System.Text
+Imports RESTRunPro
+
+''' <summary>
+''' リクエストの送信（同期・非同期）、中止、エラー
+''' </summary>
+Public Class RequestTests
+    Inherits UiTest
+
+    <Fact>
+    Public Sub StartSendsGetFromSetupWithoutFile()
+        Using srv As New TestServer
+            srv.Reply = Encoding.ASCII.GetBytes("hello")
+            Dim f = StartMain()
+            f.txtUrl.Text = srv.Url
+            f.cmbMethod.SelectedItem = "GET"
+            f.btnStart.PerformClick()
+            Assert.Equal("GET", srv.Method)
+            Assert.Equal("hello", f.txtResponse.Text)
+            Assert.Contains("Finished!", f.tsStatusMessage.Text)
+        End Using
+    End Sub
+End Class
