@@ -33,6 +33,10 @@ Public Class frmMain
     ''' timed.
     ''' </summary>
     Dim swt As New Stopwatch()
+    ''' <summary>
+    ''' WebClient of the running asynchronous request, kept so that 中止 can cancel it.
+    ''' </summary>
+    Dim wc As WebClient
     
     ''' <summary>
     ''' Main画面ロード
@@ -647,7 +651,7 @@ Public Class frmMain
         Dim j As Integer
 
         Try
-            Dim wc As New WebClient()   'サーバーにデータを送信してレスポンスを受信するためのクライアント。参照Webは追加不要。
+            wc = New WebClient()   'サーバーにデータを送信してレスポンスを受信するためのクライアント。参照Webは追加不要。
             postenc = System.Text.Encoding.GetEncoding("Shift_JIS")
             wc.Encoding = postenc
 
@@ -1343,6 +1347,8 @@ Public Class frmMain
     ''' <param name="e"></param>
     Private Sub StopToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StopToolStripMenuItem.Click
         blnProcess = False
+        '非同期リクエストを中止（完了ハンドラが中止を報告する）
+        wc.CancelAsync()
     End Sub
 
 #Region "Request - コントロール処理"

@@ -20,4 +20,20 @@ Public Class RequestTests
             Assert.Contains("Finished!", f.tsStatusMessage.Text)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub StopCancelsRunningAsyncRequest()
+        Using srv As New TestServer
+            srv.Delay = 5000
+            Dim f = StartMain(WriteConf("<Url>" & srv.Url & "</Url><Method>GET</Method><Mode>ASYNC</Mode>"))
+            f.btnStart.PerformClick()
+            Assert.False(f.grpConfiguration.Enabled)
+            WaitFor(Function() srv.Method IsNot Nothing)
+            f.btnStop.PerformClick()
+            WaitFor(Function() f.btnStart.Enabled)
+            Assert.EndsWith("Cancelled!", f.tsStatusMessage.Text)
+            Assert.Equal({"リクエストが中止されました！"}, Messages)
+            Assert.True(f.grpConfiguration.Enabled)
+        End Using
+    End Sub
 End Class

@@ -27,6 +27,22 @@ Public Module Ui
     End Function
 
     ''' <summary>
+    ''' 一時フォルダの新しいファイル名
+    ''' </summary>
+    Public Function NewPath(Optional ByVal ext As String = ".xml") As String
+        Return IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName() & ext)
+    End Function
+
+    ''' <summary>
+    ''' Http 要素の中身から設定ファイルを作る
+    ''' </summary>
+    Public Function WriteConf(ByVal body As String) As String
+        Dim path = NewPath()
+        IO.File.WriteAllText(path, "<Http>" & body & "</Http>")
+        Return path
+    End Function
+
+    ''' <summary>
     ''' frmMain の Private なハンドラを呼ぶ
     ''' </summary>
     Public Function Invoke(ByVal f As frmMain, ByVal name As String, ParamArray args() As Object) As Object
