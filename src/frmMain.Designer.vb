@@ -515,7 +515,7 @@ Partial Class frmMain
     Me.MainMenuStrip = Me.mnuMain
     Me.MaximizeBox = False
     Me.Name = "frmMain"
-    Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+    Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
     Me.Text = "RESTRunPro"
     Me.StatusStrip1.ResumeLayout(False)
     Me.StatusStrip1.PerformLayout()

@@ -100,7 +100,8 @@ Public Class frmMain
     Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' After SaveAs, a label still reading （新規） means the URL check failed, the dialog was
         ' cancelled or the save failed, so closing is cancelled. Otherwise the End statement below
-        ' stops the application at once, and later shutdown code does not run.
+        ' stops the application at once, and later shutdown code does not run, so SaveSettings is
+        ' called just before it.
         If (blnModified = True) Then
             Select Case MessageBox.Show("設定が変更されています。設定を上書き保存しますか？", My.Application.Info.Title, MessageBoxButtons.YesNoCancel)
                 Case Windows.Forms.DialogResult.Yes
@@ -133,6 +134,8 @@ Public Class frmMain
                     Exit Sub
             End Select
         End If
+        '次回起動用に設定ファイル名と画面位置を保存
+        Call SaveSettings()
         End
     End Sub
 
@@ -445,6 +448,10 @@ Public Class frmMain
     ''' </summary>
     Private Sub SaveSettings()
         My.Settings.CONFFILE = lblConfFile.Text
+        '設定ファイルに保存されていない（新規）の場合、次回は空の設定で起動する
+        If (lblConfFile.Text = "（新規）") Then
+            My.Settings.CONFFILE = ""
+        End If
         My.Settings.Save()
     End Sub
 
@@ -1004,6 +1011,8 @@ Public Class frmMain
                     Exit Sub
             End Select
         End If
+        '次回起動用に設定ファイル名と画面位置を保存
+        Call SaveSettings()
         End
     End Sub
 

@@ -15,10 +15,10 @@ Public Module Ui
     Private Const Hidden = BindingFlags.NonPublic Or BindingFlags.Instance
 
     ''' <summary>
-    ''' 前回の設定ファイル（conf）を記録して、プログラムと同じ既定インスタンスの frmMain を開く
+    ''' 前回の設定ファイル（conf、Nothing なら保存済みのまま）を記録して、プログラムと同じ既定インスタンスの frmMain を開く
     ''' </summary>
     Public Function StartMain(Optional ByVal conf As String = "") As frmMain
-        RESTRunPro.My.MySettings.Default.CONFFILE = conf
+        If conf IsNot Nothing Then RESTRunPro.My.MySettings.Default.CONFFILE = conf
         RESTRunPro.My.MyProject.Forms.frmMain = Nothing
         Dim f = RESTRunPro.My.MyProject.Forms.frmMain
         tmr.Start()
@@ -46,7 +46,6 @@ Public Module Ui
     ''' frmMain の Private なハンドラを呼ぶ
     ''' </summary>
     Public Function Invoke(ByVal f As frmMain, ByVal name As String, ParamArray args() As Object) As Object
-        If args.Length = 0 Then args = {f, EventArgs.Empty}
         Return GetType(frmMain).GetMethod(name, Hidden).Invoke(f, args)
     End Function
 
