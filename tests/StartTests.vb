@@ -70,4 +70,19 @@ Public Class StartTests
         ' Mono の WebBrowser には描画エンジンがなく、渡した文書は読み返せない
         If wb.Document IsNot Nothing Then Assert.Equal(f.txtResponse.Text, shown)
     End Sub
+
+    <Fact>
+    Public Sub HelpTopicsOpensTheCompiledHelpBesideTheProgram()
+        Dim viewer = NewPath(".sh")
+        Dim seen = NewPath(".txt")
+        IO.File.WriteAllText(viewer, "#!/bin/sh" & vbLf & "echo ""$1"" > " & seen & vbLf)
+        Process.Start("chmod", "+x " & viewer).WaitForExit()
+        Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", viewer)
+        Dim f = StartMain()
+        f.HelpTopicsToolStripMenuItem.PerformClick()
+        WaitFor(Function() IO.File.Exists(seen) AndAlso IO.File.ReadAllText(seen) <> "")
+        Dim chm = IO.File.ReadAllText(seen).Trim()
+        Assert.Equal(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RESTRunPro.chm"), chm)
+        Assert.Equal("ITSF", Text.Encoding.ASCII.GetString(IO.File.ReadAllBytes(chm), 0, 4))
+    End Sub
 End Class
