@@ -329,7 +329,7 @@ Public Class frmMain
 
                 ' Blank lines are skipped. A single line without a colon aborts the whole save and
                 ' returns False; nothing has been written to disk at that point.
-                ss = Split(Trim(txtHeaders.Text), vbNewLine)
+                ss = Split(Replace(Trim(txtHeaders.Text), vbCr, ""), vbLf)
                 arr = IsArray(ss)
                 If arr = True Then
                     For j = 0 To UBound(ss)
@@ -544,7 +544,7 @@ Public Class frmMain
 
                 ' Blank lines are skipped below. StartToolStripMenuItem has already checked every
                 ' line for a colon before this runs.
-                ss = Split(Trim(txtHeaders.Text), vbCrLf)
+                ss = Split(Replace(Trim(txtHeaders.Text), vbCr, ""), vbLf)
                 arr = IsArray(ss)
                 If arr = True Then
                     For j = 0 To UBound(ss)
@@ -676,7 +676,7 @@ Public Class frmMain
                 Dim ss() As String
                 Dim arr As Boolean
 
-                ss = Split(Trim(txtHeaders.Text), vbCrLf)
+                ss = Split(Replace(Trim(txtHeaders.Text), vbCr, ""), vbLf)
                 arr = IsArray(ss)
                 If arr = True Then
                     For j = 0 To UBound(ss)
@@ -1308,7 +1308,9 @@ Public Class frmMain
 
             ' Every line must contain a colon, including blank lines between headers.
             ' SaveConfiguration, by contrast, skips blank lines.
-            ss = Split(Trim(txtHeaders.Text), vbNewLine)
+            ' Lines end in CR LF, or in LF alone where the TextBox gives LF (Mono), so CR is dropped
+            ' and the text is split on LF, here and wherever the typed headers are read.
+            ss = Split(Replace(Trim(txtHeaders.Text), vbCr, ""), vbLf)
             arr = IsArray(ss)
             If arr = True Then
                 For j = 0 To UBound(ss)

@@ -36,4 +36,101 @@ Public Class RequestTests
             Assert.True(f.grpConfiguration.Enabled)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub GetSendsListAndTypedHeadersAndDecodesByCharset()
+        Using srv As New TestServer
+            srv.ContentType = "text/plain; charset=utf-8"
+            srv.Reply = Encoding.UTF8.GetBytes("こんにちは")
+            Dim f = StartMain()
+            f.txtUrl.Text = srv.Url
+            f.cmbMethod.SelectedItem = "GET"
+            For i = 0 To f.lstHeaders.Items.Count - 1
+                f.lstHeaders.SetSelected(i, True)
+            Next
+            ' 入力した行は LF（Mono）、読み込んだ行は CR LF で区切られる
+            f.txtHeaders.Text = "X-One:1" & vbLf & "X-Url: http://h:1/" & vbCrLf & "X-Two: 2"
+            f.btnStart.PerformClick()
+            Assert.Equal("ja", srv.Headers("Accept-Language"))
+            Assert.Equal("1", srv.Headers("X-One"))
+            Assert.Equal("http://h:1/", srv.Headers("X-Url"))
+            Assert.Equal("2", srv.Headers("X-Two"))
+            Assert.Equal("こんにちは", f.txtResponse.Text)
+            Assert.Contains("Finished!", f.tsStatusMessage.Text)
+            ' charset がなければ Shift_JIS、EUC-JP は EUC-JP で読む
+            For Each cs In {"", "; charset=EUC-JP"}
+                Dim enc = Encoding.GetEncoding(If(cs = "", "shift_jis", "euc-jp"))
+                srv.ContentType = "text/plain" & cs
+                srv.Reply = enc.GetBytes("日本語")
+                f.btnStart.PerformClick()
+                Assert.Equal("日本語", f.txtResponse.Text)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PostSendsGridRowsAsShiftJisUrlEncodedPairs()
+        Using srv As New TestServer
+            Dim f = StartMain()
+            f.txtUrl.Text = srv.Url
+            f.cmbMethod.SelectedItem = "POST"
+            f.dgvData.Rows.Add("a b", "1")
+            f.dgvData.Rows.Add("名前", "値")
+            f.btnStart.PerformClick()
+            Assert.Equal("POST", srv.Method)
+            Assert.Equal("a+b=1&%96%bc%91O=%92l", Encoding.ASCII.GetString(srv.Body))
+            Assert.Equal("OK", f.txtResponse.Text)
+            ' 行がなければ本文は空
+            f.dgvData.Rows.Clear()
+            f.btnStart.PerformClick()
+            Assert.Empty(srv.Body)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AsyncGetAndPostShowResponseAndEnableScreen()
+        Using srv As New TestServer
+            srv.Delay = 300
+            Dim f = StartMain(WriteConf("<Url>" & srv.Url & "</Url><Method>GET</Method><Mode>ASYNC</Mode>"))
+            For Each m In {"GET", "POST"}
+                f.cmbMethod.SelectedItem = m
+                srv.Reply = Encoding.ASCII.GetBytes(m)
+                f.btnStart.PerformClick()
+                Assert.False(f.btnStart.Enabled)
+                WaitFor(Function() f.btnStart.Enabled)
+                Assert.Equal(m, srv.Method)
+                Assert.Equal(m, f.txtResponse.Text)
+                Assert.True(f.grpConfiguration.Enabled)
+                Assert.Contains("Finished!", f.tsStatusMessage.Text)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RequestErrorsGiveTheirMessageAndLeaveScreenUsable()
+        Dim f = StartMain()
+        f.btnStart.PerformClick()
+        f.txtUrl.Text = "http://127.0.0.1:1/"
+        f.btnStart.PerformClick()
+        f.cmbMethod.SelectedItem = "GET"
+        f.txtHeaders.Text = "X-One 1"
+        f.btnStart.PerformClick()
+        f.txtHeaders.Text = ""
+        Using srv As New TestServer
+            srv.Status = 404
+            f.txtUrl.Text = srv.Url
+            f.btnStart.PerformClick()
+        End Using
+        Dim closed As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        closed.Start()
+        f.txtUrl.Text = "http://127.0.0.1:" & CType(closed.LocalEndpoint, Net.IPEndPoint).Port & "/"
+        closed.Stop()
+        f.btnStart.PerformClick()
+        Assert.Equal({"URLを指定してください！", "メソッドを指定してください！", "Headerの書式が正しくありません！"}, Messages.Take(3))
+        Assert.StartsWith("エラーが発生しました！", Messages(3))
+        Assert.Contains("Not Found", Messages(3))
+        Assert.StartsWith("サーバーにアクセスできません！", Messages(4))
+        Assert.Equal(5, Messages.Count)
+        Assert.True(f.btnStart.Enabled AndAlso f.grpConfiguration.Enabled)
+    End Sub
 End Class
