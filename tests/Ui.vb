@@ -43,7 +43,7 @@ Public Module Ui
     End Function
 
     ''' <summary>
-    ''' frmMain の Private なハンドラを呼ぶ
+    ''' frmMain の Private なメソッドを呼ぶ
     ''' </summary>
     Public Function Invoke(ByVal f As frmMain, ByVal name As String, ParamArray args() As Object) As Object
         Return GetType(frmMain).GetMethod(name, Hidden).Invoke(f, args)
