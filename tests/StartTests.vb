@@ -17,7 +17,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub BrokenOrMissingEnvironmentFileGetsItsMessage()
-        Environment.CurrentDirectory = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
+        Environment.CurrentDirectory = IO.Directory.CreateDirectory(NewPath("")).FullName
         IO.File.WriteAllText("HttpMethods.xml", "<Methods><Method>GET</Method></Methods>")
         Dim f = StartMain()
         Assert.Equal("環境ファイル（HttpMethods.xml）の内容が正しくありません！", Messages(0))
