@@ -194,7 +194,8 @@ Public Class frmMain
             For Each elm As XmlNode In nodes
                 ' Children of Http are read in file order, and unknown element names are ignored.
                 ' A Header that matches a list item exactly after trimming selects that item. Any
-                ' other Header is appended to txtHeaders, one per line.
+                ' other Header is appended to txtHeaders, one per line, with no line break after the
+                ' last.
                 For Each node In elm
                     Select Case node.Name
                         Case "Url"
@@ -219,7 +220,8 @@ Public Class frmMain
                                 End If
                             Next
                             If (bln = False) Then
-                                txtHeaders.Text += node.InnerText + vbNewLine
+                                If (txtHeaders.Text <> "") Then txtHeaders.Text += vbNewLine
+                                txtHeaders.Text += node.InnerText
                             End If
                         Case "Data"
                             ' A Data element without a Name attribute makes GetNamedItem return

@@ -44,7 +44,7 @@ Public Class ConfigurationTests
         Assert.Equal("http://127.0.0.1/b", f.txtUrl.Text)
         Assert.Equal("POST", f.cmbMethod.Text)
         Assert.Equal({f.lstHeaders.Items(1)}, f.lstHeaders.SelectedItems.Cast(Of Object))
-        Assert.Equal("X-One: 1", f.txtHeaders.Text.Trim())
+        Assert.Equal("X-One: 1", f.txtHeaders.Text)
         Assert.Equal({"n", "v"}, {f.dgvData.Item(0, 0).Value, f.dgvData.Item(1, 0).Value})
         Assert.Equal(2, f.dgvData.RowCount)
         Assert.Empty(Messages)

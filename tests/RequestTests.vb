@@ -69,6 +69,16 @@ Public Class RequestTests
     End Sub
 
     <Fact>
+    Public Sub FileWithTypedHeadersIsSentAsLoaded()
+        Using srv As New TestServer
+            Dim f = StartMain(WriteConf("<Url>" & srv.Url & "</Url><Method>GET</Method><Header>X-Test: one</Header><Header>X-Other: two</Header>"))
+            f.btnStart.PerformClick()
+            Assert.Empty(Messages)
+            Assert.Equal({"one", "two"}, {srv.Headers("X-Test"), srv.Headers("X-Other")})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PostSendsGridRowsAsShiftJisUrlEncodedPairs()
         Using srv As New TestServer
             Dim f = StartMain()
