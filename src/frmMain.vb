@@ -68,6 +68,10 @@ Public Class frmMain
         '環境ファイル（HTTPヘッダ）をロード
         LoadHeaders(My.Settings.HTTPHEADERS)
 
+        ' Post Data は POST のときだけ表示する（設定ファイルの POST はロード時に表示し直される）
+        dgvData.Visible = False
+        lblData.Visible = False
+
         '設定ファイルをロード
         If (My.Settings.CONFFILE) <> "" Then
             ' Runs after LoadMethods and LoadHeaders because Method and Header values in the file
@@ -76,8 +80,6 @@ Public Class frmMain
             LoadConfiguration(My.Settings.CONFFILE)
             strPath = Path.GetDirectoryName(My.Settings.CONFFILE)
         End If
-        dgvData.Visible = False
-        lblData.Visible = False
 
         'ステータス初期画面表示
         tsStatusMessage.Text = ""

@@ -8,7 +8,7 @@ Public Class ConfigurationTests
 
     <Fact>
     Public Sub FileOpenAtExitIsLoadedAtNextStart()
-        Dim path = WriteConf("<Url>http://127.0.0.1/x</Url><Method>POST</Method>")
+        Dim path = WriteConf("<Url>http://127.0.0.1/x</Url><Method>POST</Method><Data Name=""a"">1</Data><Data Name=""b"">2</Data>")
         Dim f = StartMain()
         Files.Enqueue(path)
         f.btnFileOpen.PerformClick()
@@ -16,6 +16,13 @@ Public Class ConfigurationTests
         f = StartMain(Nothing)
         Assert.Equal(path, f.lblConfFile.Text)
         Assert.Equal("http://127.0.0.1/x", f.txtUrl.Text)
+        ' POST の Post Data は表示され、上書き保存しても Data 行が残る
+        Assert.True(f.dgvData.Visible AndAlso f.lblData.Visible)
+        f.txtUrl.Text = "http://127.0.0.1/y"
+        f.btnFileSave.PerformClick()
+        Dim doc = XDocument.Load(path)
+        Assert.Equal("http://127.0.0.1/y", doc.Root.Element("Url").Value)
+        Assert.Equal({"a=1", "b=2"}, doc.Root.Elements("Data").Select(Function(d) d.@Name & "=" & d.Value))
         ' 保存されていない（新規）で終わった次の起動は、空の設定で開く
         f.btnFileNew.PerformClick()
         Invoke(f, "SaveSettings")
