@@ -68,7 +68,7 @@ Public Class frmMain
         '環境ファイル（HTTPヘッダ）をロード
         LoadHeaders(My.Settings.HTTPHEADERS)
 
-        ' Post Data は POST のときだけ表示する（設定ファイルの POST はロード時に表示し直される）
+        'Post Data 初期画面表示（設定ファイルが POST の場合はロードで再表示）
         dgvData.Visible = False
         lblData.Visible = False
 
