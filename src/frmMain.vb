@@ -564,11 +564,11 @@ Public Class frmMain
             'POST・GET処理
             Windows.Forms.Cursor.Current = Cursors.WaitCursor
             Dim resBinaryData() As Byte = Nothing
-            'POSTの場合
-            If (strHttpMethod = "POST") Then
-                ' UploadData without a method argument sends a POST. The body is the Shift_JIS
-                ' bytes of the already URL-encoded string built by BuildPostData.
-                resBinaryData = wc.UploadData(New Uri(strUrl), postenc.GetBytes(strHttpPostData))
+            'POST（GET以外のメソッド）の場合
+            If (strHttpMethod <> "GET") Then
+                ' UploadData sends the chosen method. The body is the Shift_JIS bytes of the
+                ' already URL-encoded string built by BuildPostData, empty for other than POST.
+                resBinaryData = wc.UploadData(New Uri(strUrl), strHttpMethod, postenc.GetBytes(strHttpPostData))
                 'GETの場合
             ElseIf (strHttpMethod = "GET") Then
                 resBinaryData = wc.DownloadData(New Uri(strUrl))
@@ -693,10 +693,10 @@ Public Class frmMain
                 End If
             End If
 
-            'POSTの場合
+            'POST（GET以外のメソッド）の場合
             Me.Cursor = Cursors.WaitCursor
             Call DisableScreen()
-            If (strHttpMethod = "POST") Then
+            If (strHttpMethod <> "GET") Then
                 Dim strAsyncToken As String = Now.Ticks()
                 ' Each request creates a new WebClient, so the handler is attached once per client
                 ' and runs once per response.

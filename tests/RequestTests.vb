@@ -98,11 +98,13 @@ Public Class RequestTests
     End Sub
 
     <Fact>
-    Public Sub AsyncGetAndPostShowResponseAndEnableScreen()
+    Public Sub AsyncRequestsShowResponseAndEnableScreen()
         Using srv As New TestServer
             srv.Delay = 300
             Dim f = StartMain(WriteConf("<Url>" & srv.Url & "</Url><Method>GET</Method><Mode>ASYNC</Mode>"))
-            For Each m In {"GET", "POST"}
+            ' HttpMethods.xml に書き足したメソッドも送られる
+            f.cmbMethod.Items.Add("PUT")
+            For Each m In {"GET", "POST", "PUT"}
                 f.cmbMethod.SelectedItem = m
                 srv.Reply = Encoding.ASCII.GetBytes(m)
                 f.btnStart.PerformClick()
