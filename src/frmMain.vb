@@ -322,9 +322,8 @@ Public Class frmMain
 
             modeElem = docConfig.CreateElement("Mode")
             rootConfig.AppendChild(modeElem)
-            ' Mode is always written as SYNC, so a file saved here reloads in synchronous mode
-            ' whatever Mode it held before.
-            modeElem.InnerText = "SYNC"
+            ' Mode is written as loaded from the file, "SYNC" for a setup that came from no file.
+            modeElem.InnerText = strMode
 
             If (Trim(txtHeaders.Text) <> "") Then
                 Dim ss() As String
