@@ -1075,13 +1075,20 @@ Public Class frmMain
 
         If sfd.ShowDialog() = DialogResult.OK Then
             'OKボタンがクリックされたとき、選択されたファイル名を表示する
-            Dim sw As New StreamWriter(sfd.FileName, False, Encoding.Default)
-            sw.Write(txtResponse.Text)
-            sw.Close()
-            MessageBox.Show(sfd.FileName + " にで保存しました。", _
-                            My.Application.Info.Title, _
-                            MessageBoxButtons.OK, _
-                            MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
+            Try
+                Using sw As New StreamWriter(sfd.FileName, False, Encoding.Default)
+                    sw.Write(txtResponse.Text)
+                End Using
+                MessageBox.Show(sfd.FileName + " にで保存しました。", _
+                                My.Application.Info.Title, _
+                                MessageBoxButtons.OK, _
+                                MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1)
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, _
+                                My.Application.Info.Title, _
+                                MessageBoxButtons.OK, _
+                                MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+            End Try
         End If
     End Sub
 
