@@ -19,7 +19,7 @@ Public Class frmMain
     Dim blnModified = False
     ''' <summary>
     ''' "SYNC" or "ASYNC", taken from the loaded file. It decides which request path Start uses.
-    ''' A setup that came from no file is sent as "SYNC", as SaveConfiguration would write it.
+    ''' A setup that came from no file is "SYNC". SaveConfiguration writes it back as it is.
     ''' </summary>
     Dim strMode As String = "SYNC"
     Dim strExe As String
