@@ -327,14 +327,12 @@ Public Class frmMain
 
             If (Trim(txtHeaders.Text) <> "") Then
                 Dim ss() As String
-                Dim arr As Boolean
                 Dim j As Integer
 
                 ' Blank lines are skipped. A single line without a colon aborts the whole save and
                 ' returns False; nothing has been written to disk at that point.
                 ss = Split(Replace(Trim(txtHeaders.Text), vbCr, ""), vbLf)
-                arr = IsArray(ss)
-                If arr = True Then
+                If IsArray(ss) Then
                     For j = 0 To UBound(ss)
                         If (Trim(ss(j)) <> "") Then
                             If (InStr(ss(j), ":") = 0) Then
@@ -543,13 +541,11 @@ Public Class frmMain
             'リクエストヘッダー設定（テキスト・ボックスで入力） 
             If (Trim(txtHeaders.Text) <> "") Then
                 Dim ss() As String
-                Dim arr As Boolean
 
                 ' Blank lines are skipped below. StartToolStripMenuItem has already checked every
                 ' line for a colon before this runs.
                 ss = Split(Replace(Trim(txtHeaders.Text), vbCr, ""), vbLf)
-                arr = IsArray(ss)
-                If arr = True Then
+                If IsArray(ss) Then
                     For j = 0 To UBound(ss)
                         If (ss(j) <> "") Then
                             strHttpHdrName = Strings.Left(ss(j), InStr(ss(j), ":") - 1)
@@ -677,11 +673,9 @@ Public Class frmMain
             'リクエストヘッダー設定（テキスト・ボックスで入力） 
             If (Trim(txtHeaders.Text) <> "") Then
                 Dim ss() As String
-                Dim arr As Boolean
 
                 ss = Split(Replace(Trim(txtHeaders.Text), vbCr, ""), vbLf)
-                arr = IsArray(ss)
-                If arr = True Then
+                If IsArray(ss) Then
                     For j = 0 To UBound(ss)
                         If (ss(j) <> "") Then
                             strHttpHdrName = Strings.Left(ss(j), InStr(ss(j), ":") - 1)
@@ -1313,7 +1307,6 @@ Public Class frmMain
         'ヘッダーの入力チェック（テキスト入力）
         If (Trim(txtHeaders.Text) <> "") Then
             Dim ss() As String
-            Dim arr As Boolean
             Dim j As Integer
 
             ' Every line must contain a colon, including blank lines between headers.
@@ -1321,8 +1314,7 @@ Public Class frmMain
             ' Lines end in CR LF, or in LF alone where the TextBox gives LF (Mono), so CR is dropped
             ' and the text is split on LF, here and wherever the typed headers are read.
             ss = Split(Replace(Trim(txtHeaders.Text), vbCr, ""), vbLf)
-            arr = IsArray(ss)
-            If arr = True Then
+            If IsArray(ss) Then
                 For j = 0 To UBound(ss)
                     If (InStr(ss(j), ":") = 0) Then
                         MessageBox.Show("Headerの書式が正しくありません！", _
