@@ -1113,7 +1113,7 @@ Public Class frmMain
             Call SaveAsToolStripMenuItem_Click(sender, e)
         Else
             '上書き保存処理
-            Dim ret = SaveConfiguration(lblConfFile.Text)
+            Call SaveConfiguration(lblConfFile.Text)
         End If
     End Sub
 
